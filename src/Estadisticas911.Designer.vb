@@ -248,6 +248,7 @@ Partial Class Estadisticas911
         '-----------------------------
         'dgv_inscritos
         '--------------------------------
+        Me.dgv_inscritos.AllowUserToAddRows = False
         Me.dgv_inscritos.AllowUserToDeleteRows = False
         Me.dgv_inscritos.BackgroundColor = System.Drawing.Color.White
         Me.dgv_inscritos.BorderStyle = System.Windows.Forms.BorderStyle.None
@@ -285,6 +286,7 @@ Partial Class Estadisticas911
         '-----------------------------
         'dgv_egresados
         '--------------------------------
+        Me.dgv_egresados.AllowUserToAddRows = False
         Me.dgv_egresados.AllowUserToDeleteRows = False
         Me.dgv_egresados.BackgroundColor = System.Drawing.Color.White
         Me.dgv_egresados.BorderStyle = System.Windows.Forms.BorderStyle.None
@@ -320,6 +322,7 @@ Partial Class Estadisticas911
         '-----------------------------
         'dgv_titulados
         '--------------------------------
+        Me.dgv_titulados.AllowUserToAddRows = False
         Me.dgv_titulados.AllowUserToDeleteRows = False
         Me.dgv_titulados.BackgroundColor = System.Drawing.Color.White
         Me.dgv_titulados.BorderStyle = System.Windows.Forms.BorderStyle.None
@@ -355,6 +358,7 @@ Partial Class Estadisticas911
         '-----------------------------
         'dgv_bajas
         '--------------------------------
+        Me.dgv_bajas.AllowUserToAddRows = False
         Me.dgv_bajas.AllowUserToDeleteRows = False
         Me.dgv_bajas.BackgroundColor = System.Drawing.Color.White
         Me.dgv_bajas.BorderStyle = System.Windows.Forms.BorderStyle.None

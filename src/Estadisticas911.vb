@@ -382,9 +382,10 @@ Public Class Estadisticas911
     End Sub
 
     ''' <summary>
-    ''' ValueChanged also fires when the check box is toggled. Unchecking it clears the cycle label.
+    ''' ValueChanged also fires when the check box is toggled; under Mono only MouseUp does. Unchecking
+    ''' it clears the cycle label.
     ''' </summary>
-    Private Sub dtp_fechacorte_ValueChanged(sender As Object, e As EventArgs) Handles dtp_fechacorte.ValueChanged
+    Private Sub dtp_fechacorte_ValueChanged(sender As Object, e As EventArgs) Handles dtp_fechacorte.ValueChanged, dtp_fechacorte.MouseUp
         If CType(sender, DateTimePicker).Checked = True Then
             ObtenerCicloEscolarActual(CType(sender, DateTimePicker).Value)
 

@@ -29,13 +29,15 @@ construir() {
     done
 }
 
+responde() { (exec 3<>"/dev/tcp/127.0.0.1/$PUERTO") 2>/dev/null; }
+
 servidor() {
-    if ! (exec 3<>"/dev/tcp/127.0.0.1/$PUERTO") 2>/dev/null; then
+    if ! responde; then
         mono stubs/SqlServerStandIn/bin/Debug/net48/SqlServerStandIn.exe "$PUERTO" &
         local pid=$!
         trap "kill $pid" EXIT
         for _ in $(seq 50); do
-            (exec 3<>"/dev/tcp/127.0.0.1/$PUERTO") 2>/dev/null && return
+            responde && return
             sleep 0.2
         done
         echo "The SQL Server stand-in did not start on port $PUERTO" >&2

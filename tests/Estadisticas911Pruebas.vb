@@ -4,6 +4,7 @@ Imports Estadisticas_SEP911
 Public Class Estadisticas911Pruebas
     Private ReadOnly cadena As String = ConfigurationManager.ConnectionStrings("SIAE").ConnectionString
     Private ReadOnly actual As String() = Respuestas.CicloDe(Date.Today)
+    Private ReadOnly escritorio As String = IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop)).FullName
 
     Private Function Abrir() As Estadisticas911
         Dim f As New Estadisticas911(cadena, ConfigurationManager.AppSettings("facultad"))
@@ -87,8 +88,6 @@ Public Class Estadisticas911Pruebas
 
     <Fact>
     Public Sub Exportar_EscribeUnCsvPorTablaEnElEscritorio()
-        Dim escritorio As String = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
-        IO.Directory.CreateDirectory(escritorio)
         Dim archivos = {"inscritos", "egresados", "titulados", "bajas"}.Select(Function(t) IO.Path.Combine(escritorio, $"Alumnos {t} {actual(0)} {actual(1)}.csv")).ToList()
         Using f = Abrir(), r As New Respuestas
             Generar(f, #2024-01-01#, #2025-12-31#)
@@ -112,8 +111,7 @@ Public Class Estadisticas911Pruebas
         tabla.Columns.Add("oculta")
         tabla.Rows.Add("Núñez, Carla", "dijo ""sí""", "x")
         tabla.Rows.Add("Ana", "línea" & vbLf & "dos", "y")
-        Dim archivo As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Desktop), "prueba csv 911.csv")
-        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(archivo))
+        Dim archivo As String = IO.Path.Combine(escritorio, "prueba csv 911.csv")
         Using f As New Form, dgv As New DataGridView With {.DataSource = tabla}
             f.Controls.Add(dgv)
             f.Show()
@@ -128,8 +126,6 @@ Public Class Estadisticas911Pruebas
 
     <Fact>
     Public Sub CrearTxtEnEscritorio_EscribeElArchivoYMuestraLosErrores()
-        Dim escritorio As String = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
-        IO.Directory.CreateDirectory(escritorio)
         Dim archivo As String = IO.Path.Combine(escritorio, "prueba 911.txt")
         Using f = Abrir(), r As New Respuestas
             f.CrearTxtEnEscritorio("prueba 911", "Año, ciclo")

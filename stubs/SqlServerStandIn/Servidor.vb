@@ -207,28 +207,14 @@ Module Servidor
         Select Case tipo
             Case &H26, &H6F
                 r.ReadByte()
-                Dim largo As Byte = r.ReadByte()
-                If largo = 0 Then Return DBNull.Value
-                If tipo = &H26 Then Return If(largo = 8, r.ReadInt64(), If(largo = 4, r.ReadInt32(), If(largo = 2, r.ReadInt16(), r.ReadByte())))
-                If largo = 4 Then Return New Date(1900, 1, 1).AddDays(r.ReadUInt16()).AddMinutes(r.ReadUInt16())
-                Return New Date(1900, 1, 1).AddDays(r.ReadInt32()).AddMilliseconds(r.ReadUInt32() * 10 / 3)
-            Case &HA7, &HAF, &HE7, &HEF
-                Dim maximo As UShort = r.ReadUInt16()
-                r.ReadBytes(5)
-                Dim bytes As New MemoryStream
-                If maximo = &HFFFF Then
-                    If r.ReadUInt64() = ULong.MaxValue Then Return DBNull.Value
-                    Dim parte As UInteger = r.ReadUInt32()
-                    While parte > 0
-                        bytes.Write(r.ReadBytes(parte), 0, parte)
-                        parte = r.ReadUInt32()
-                    End While
-                Else
-                    Dim largo As UShort = r.ReadUInt16()
-                    If largo = &HFFFF Then Return DBNull.Value
-                    bytes.Write(r.ReadBytes(largo), 0, largo)
-                End If
-                Return If(tipo >= &HE7, Encoding.Unicode, Encoding.GetEncoding(1252)).GetString(bytes.ToArray())
+                If r.ReadByte() = 0 Then Return DBNull.Value
+                If tipo = &H26 Then Return r.ReadInt32()
+                Return New Date(1900, 1, 1).AddDays(r.ReadUInt16()).AddMinutes(r.ReadUInt16())
+            Case &HAF, &HE7
+                r.ReadBytes(7) ' maximum length and collation
+                Dim largo As UShort = r.ReadUInt16()
+                If largo = &HFFFF Then Return DBNull.Value
+                Return If(tipo = &HE7, Encoding.Unicode, Encoding.GetEncoding(1252)).GetString(r.ReadBytes(largo))
             Case Else
                 Throw New NotSupportedException($"The stand-in reads no parameter of type 0x{tipo:X2}.")
         End Select

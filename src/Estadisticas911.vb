@@ -49,12 +49,19 @@ Public Class Estadisticas911
         _calculaFacade = New CalcularFacade(connectionString, facultad)
     End Sub
     ''' <summary>
-    ''' This stores the current cycle in _cicloEscolar. Its Ciclo and Periodo go to the stored
-    ''' procedure and into the exported file names.
+    ''' This stores the cycle of fecha, the cut-off date, in _cicloEscolar. Its Ciclo and Periodo go
+    ''' to the stored procedure and into the exported file names. When no cycle is found for fecha
+    ''' it stores an empty one, and the procedure then reports that no cycle holds the cut-off date.
     ''' </summary>
     Private Function ObtenerCicloEscolarActual(fecha As Date) As Boolean
-        Dim ciclosEscolaresResult = _ciclosEscolaresFacade.GetCicloEscolarActualYAnterior(6, Date.Today, False)
-        _cicloEscolar = ciclosEscolaresResult.CicloEscolarActual
+        Try
+            Dim ciclosEscolaresResult = _ciclosEscolaresFacade.GetCicloEscolarActualYAnterior(6, fecha, False)
+            _cicloEscolar = ciclosEscolaresResult.CicloEscolarActual
+            Return True
+        Catch ex As Exception
+            _cicloEscolar = New Calcular_Ciclo_Periodo.CicloEscolar With {.Ciclo = "", .Periodo = ""}
+            Return False
+        End Try
     End Function
     Private Sub b_generar_Click(sender As Object, e As EventArgs) Handles b_generar.Click
         'Desplegar un mensaje de advertencia antes de generar
@@ -130,6 +137,17 @@ Public Class Estadisticas911
         lab_espera.Refresh()
         lab_espera.Text = "Cargando información de alumnos ..."
         lab_espera.Refresh()
+
+        ' The previous run's rows and counts go first, so a table that now comes back empty or with
+        ' -1, or a run that fails, shows none of them and exports none of them.
+        dgv_inscritos.DataSource = Nothing
+        dgv_egresados.DataSource = Nothing
+        dgv_titulados.DataSource = Nothing
+        dgv_bajas.DataSource = Nothing
+        lab_inscritos.Text = "0"
+        lab_egresados.Text = "0"
+        lab_titulados.Text = "0"
+        lab_bajas.Text = "0"
 
         'Consultas
         Dim ds As DataSet = Consultas_Estadisticas_SEP911_BD(dtp_fechai.Value, dtp_fechaf.Value, dtp_fechacorte.Value, _cicloEscolar.Ciclo, _cicloEscolar.Periodo)

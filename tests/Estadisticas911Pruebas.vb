@@ -41,6 +41,8 @@ Public Class Estadisticas911Pruebas
         Using f = Abrir()
             Respuestas.Clic(f.dtp_fechacorte, 8, 10)
             Assert.Equal($"{actual(0)} - {actual(1)}", f.labCicloPeriodo.Text)
+            f.dtp_fechacorte.Value = #2025-03-01#
+            Assert.Equal("2024-2025 - 02", f.labCicloPeriodo.Text)
             Respuestas.Clic(f.dtp_fechacorte, 8, 10)
             Assert.Equal("", f.labCicloPeriodo.Text)
         End Using
@@ -62,6 +64,11 @@ Public Class Estadisticas911Pruebas
             Generar(f, #2026-01-01#, #2026-12-31#)
             Assert.True(f.dgv_inscritos.Columns.Contains("promedio general") AndAlso f.dgv_inscritos.Columns.Contains("promedio por semestre"))
             Assert.Equal({1007}, f.dgv_egresados.Rows.Cast(Of DataGridViewRow).Select(Function(x) CInt(x.Cells(0).Value)))
+
+            ' No one graduated in 2027: none of the previous run's graduates stay.
+            Generar(f, #2027-01-01#, #2027-12-31#)
+            Assert.Equal(0, f.dgv_egresados.RowCount)
+            Assert.Equal("0", f.lab_egresados.Text)
         End Using
     End Sub
 

@@ -55,7 +55,7 @@ Public Class Estadisticas911
     ''' </summary>
     Private Function ObtenerCicloEscolarActual(fecha As Date) As Boolean
         Try
-            Dim ciclosEscolaresResult = _ciclosEscolaresFacade.GetCicloEscolarActualYAnterior(6, fecha, False)
+            Dim ciclosEscolaresResult = _ciclosEscolaresFacade.GetCicloEscolarActualYAnterior(Escuela.NivelEducativo.Superior, fecha, False)
             _cicloEscolar = ciclosEscolaresResult.CicloEscolarActual
             Return True
         Catch ex As Exception

@@ -4,7 +4,7 @@ Imports CalcularAlumnosDatosFacultad
 Public Class Estadisticas911
     ''' <summary>
     ''' The position of each member is the index of a result set returned by
-    ''' Consulta_Estadisticas_SEP911_BD, from INSCRITOS = 0 to SEP911 = 7. Reordering or inserting
+    ''' Consulta_Estadisticas_911_4, from INSCRITOS = 0 to SEP911 = 7. Reordering or inserting
     ''' members makes every table lookup read the wrong result set.
     ''' </summary>
     Enum TABLAS

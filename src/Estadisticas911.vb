@@ -152,8 +152,6 @@ Public Class Estadisticas911
         'Consultas
         Dim ds As DataSet = Consultas_Estadisticas_SEP911_BD(dtp_fechai.Value, dtp_fechaf.Value, dtp_fechacorte.Value, _cicloEscolar.Ciclo, _cicloEscolar.Periodo)
 
-        Dim listaGrupos As ArrayList = Nothing
-
         If Not ds Is Nothing Then
             Dim DTInscritos As DataTable = ds.Tables.Item(TABLAS.INSCRITOS)
 
@@ -293,8 +291,6 @@ Public Class Estadisticas911
         End Try
 
         ' Every failure path ends here and returns Nothing, and Iniciar_Proceso relies on that.
-        dato = Nothing
-
         Return Nothing
     End Function
 
